@@ -1,0 +1,97 @@
+Imports System
+Imports System.Threading
+Imports System.Net.Sockets
+Imports System.Text
+
+Public Class ClientHandler
+    Public Const msgPrefix As String = "[["
+    Public Const msgSuffix As String = "]]"
+
+    Dim clientSocket As TcpClient
+    Dim clNo As String
+
+    Private mPlayer As Player
+    Private mctThread As Thread
+
+
+    Private Delegate Sub dataParser(ByVal code As String, ByVal value As String)
+    Private parse As dataParser
+
+    Public Sub New()
+        parse = AddressOf parseCode
+    End Sub
+
+    Public Sub startClient(ByVal inClientSocket As TcpClient, ByVal clineNo As String)
+        clientSocket = inClientSocket
+        clNo = clineNo
+        mctThread = New Thread(AddressOf listen)
+        mctThread.Start()
+    End Sub
+
+
+    Public Sub sendMsg(ByVal code As String, ByVal msg As String)
+        Dim nwStream As NetworkStream = clientSocket.GetStream()
+        Dim sendBytes As [Byte]() = Encoding.ASCII.GetBytes(msgPrefix & code & msg & msgSuffix)
+        nwStream.Write(sendBytes, 0, sendBytes.Length)
+        nwStream.Flush()
+    End Sub
+
+    Private Sub listen()
+        Dim i As Integer
+        Dim bytesFrom As [Byte]()
+
+        Dim nwStream As NetworkStream = clientSocket.GetStream()
+
+        Try
+            While (True)
+
+                i = clientSocket.ReceiveBufferSize
+
+                bytesFrom = New [Byte](i) {}
+                nwStream.Read(bytesFrom, 0, i)
+                Dim dataFromClient As String = Encoding.ASCII.GetString(bytesFrom)
+                parseData(dataFromClient)
+                nwStream.Flush()
+            End While
+        Catch ex As Exception
+            clientSocket.Close()
+            If Not mPlayer Is Nothing Then
+                mPlayer.UserID = -1
+            End If
+        End Try
+
+    End Sub
+
+    Private Sub parseData(ByVal data As String)
+        While (data.Contains(msgPrefix))
+            parse.Invoke(data.Substring(2, 4), data.Substring(6, data.IndexOf(msgSuffix) - 6))
+            data = data.Substring(data.IndexOf(msgSuffix) + msgSuffix.Length, data.Length - (data.IndexOf(msgSuffix) + msgSuffix.Length))
+        End While
+    End Sub
+
+    Private Sub parseCode(ByVal code As String, ByVal msg As String)
+        Select Case code
+            Case "0001" 'start the game
+                Me.sendMsg("0001", homeTeam.Name)
+                Me.sendMsg("0002", awayTeam.Name)
+                For k As Integer = 0 To homeTeam.PlayerCount - 1
+                    Me.sendMsg("0003", homeTeam(k).Name)
+                Next
+                For k As Integer = 0 To awayTeam.PlayerCount - 1
+                    Me.sendMsg("0004", awayTeam(k).Name)
+                Next
+            Case "0002"
+                Dim pl As Player = Player.getByPID(Val(msg))
+                If Not pl Is Nothing Then
+                    If pl.UserID = -1 Then
+                        pl.UserID = CLng(clNo)
+                        mPlayer = pl
+                        Me.sendMsg("0005", timeout - 10)
+                    Else : Me.sendMsg("0005", "-")
+                    End If
+                Else : Me.sendMsg("0005", "-")
+                End If
+
+        End Select
+    End Sub
+End Class
