@@ -57,4 +57,13 @@ Partial Module mXML
         Next i
     End Sub
 
+    Private Function readPlayer(ByVal playerNode As XmlNode) As Player
+        ' The children are read by position: name, shirt number and role.
+        Dim pl As New Player
+        pl.Name = playerNode.ChildNodes.Item(0).InnerText
+        pl.Number = playerNode.ChildNodes.Item(1).InnerText
+        pl.Role = playerNode.ChildNodes.Item(2).InnerText
+        Return pl
+    End Function
+
 End Module
