@@ -25,11 +25,15 @@ Public Class ClientHandler
         clientSocket = inClientSocket
         clNo = clineNo
         mctThread = New Thread(AddressOf listen)
+        ' A background thread does not keep the program running once the window is closed.
+        mctThread.IsBackground = True
         mctThread.Start()
     End Sub
 
 
     Public Sub sendMsg(ByVal code As String, ByVal msg As String)
+        ' A client whose connection has ended is no longer sent to.
+        If Not clientSocket.Connected Then Exit Sub
         Dim nwStream As NetworkStream = clientSocket.GetStream()
         Dim sendBytes As [Byte]() = Encoding.ASCII.GetBytes(msgPrefix & code & msg & msgSuffix)
         nwStream.Write(sendBytes, 0, sendBytes.Length)
@@ -48,7 +52,8 @@ Public Class ClientHandler
                 i = clientSocket.ReceiveBufferSize
 
                 bytesFrom = New [Byte](i) {}
-                nwStream.Read(bytesFrom, 0, i)
+                ' Read returns 0 once the client has closed its connection, which ends it like a failed read.
+                If nwStream.Read(bytesFrom, 0, i) = 0 Then Throw New IO.EndOfStreamException()
                 Dim dataFromClient As String = Encoding.ASCII.GetString(bytesFrom)
                 parseData(dataFromClient)
                 nwStream.Flush()
