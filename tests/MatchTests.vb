@@ -13,8 +13,9 @@ Public Module Match
     Public Function WriteTemp(ByVal name As String, ByVal text As String) As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
-        File.WriteAllText(Path.Combine(folder, name), text)
-        Return Path.Combine(folder, name)
+        Dim filePath As String = Path.Combine(folder, name)
+        File.WriteAllText(filePath, text)
+        Return filePath
     End Function
 
     ''' <summary>

@@ -17,11 +17,12 @@ public class Simulator {
 
     public static void main(String[] args) throws Exception {
         Document doc = DocumentBuilderFactory.newInstance().newDocumentBuilder().parse(new File(args[0]));
-        Node homeNode = doc.getElementsByTagName("team").item(0);
-        Node awayNode = doc.getElementsByTagName("team").item(1);
-        int homeCount = elements(elements(homeNode).get(1)).size();
-        int awayCount = elements(elements(awayNode).get(1)).size();
-        String seed = elements(homeNode).get(0).getTextContent() + elements(awayNode).get(0).getTextContent();
+        // Each team element holds its name, then one element per player.
+        List<Node> home = elements(doc.getElementsByTagName("team").item(0));
+        List<Node> away = elements(doc.getElementsByTagName("team").item(1));
+        int homeCount = elements(home.get(1)).size();
+        int awayCount = elements(away.get(1)).size();
+        String seed = home.get(0).getTextContent() + away.get(0).getTextContent();
         Random random = new Random(seed.hashCode());
         File output = new File(args[2]);
 
