@@ -12,6 +12,8 @@ Public Class ClientHandler
 
     Private mPlayer As Player
     Private mctThread As Thread
+    ' The start of a message whose end has not arrived yet.
+    Private mPending As String = ""
 
 
     Private Delegate Sub dataParser(ByVal code As String, ByVal value As String)
@@ -35,7 +37,7 @@ Public Class ClientHandler
         ' A client whose connection has ended is no longer sent to.
         If Not clientSocket.Connected Then Exit Sub
         Dim nwStream As NetworkStream = clientSocket.GetStream()
-        Dim sendBytes As [Byte]() = Encoding.ASCII.GetBytes(msgPrefix & code & msg & msgSuffix)
+        Dim sendBytes As [Byte]() = Encoding.UTF8.GetBytes(msgPrefix & code & msg & msgSuffix)
         nwStream.Write(sendBytes, 0, sendBytes.Length)
         nwStream.Flush()
     End Sub
@@ -53,8 +55,9 @@ Public Class ClientHandler
 
                 bytesFrom = New [Byte](i) {}
                 ' Read returns 0 once the client has closed its connection, which ends it like a failed read.
-                If nwStream.Read(bytesFrom, 0, i) = 0 Then Throw New IO.EndOfStreamException()
-                Dim dataFromClient As String = Encoding.ASCII.GetString(bytesFrom)
+                i = nwStream.Read(bytesFrom, 0, i)
+                If i = 0 Then Throw New IO.EndOfStreamException()
+                Dim dataFromClient As String = Encoding.ASCII.GetString(bytesFrom, 0, i)
                 parseData(dataFromClient)
                 nwStream.Flush()
             End While
@@ -68,10 +71,13 @@ Public Class ClientHandler
     End Sub
 
     Private Sub parseData(ByVal data As String)
-        While (data.Contains(msgPrefix))
+        ' A message split across reads is kept until its end arrives.
+        data = mPending & data
+        While (data.Contains(msgPrefix) And data.Contains(msgSuffix))
             parse.Invoke(data.Substring(2, 4), data.Substring(6, data.IndexOf(msgSuffix) - 6))
             data = data.Substring(data.IndexOf(msgSuffix) + msgSuffix.Length, data.Length - (data.IndexOf(msgSuffix) + msgSuffix.Length))
         End While
+        mPending = data
     End Sub
 
     Private Sub parseCode(ByVal code As String, ByVal msg As String)
@@ -88,12 +94,15 @@ Public Class ClientHandler
             Case "0002"
                 Dim pl As Player = Player.getByPID(Val(msg))
                 If Not pl Is Nothing Then
-                    If pl.UserID = -1 Then
-                        pl.UserID = CLng(clNo)
-                        mPlayer = pl
-                        Me.sendMsg("0005", timeout - 10)
-                    Else : Me.sendMsg("0005", "-")
-                    End If
+                    ' Handler threads claim one at a time, so a free player goes to one client only.
+                    SyncLock pl
+                        If pl.UserID = -1 Then
+                            pl.UserID = CLng(clNo)
+                            mPlayer = pl
+                            Me.sendMsg("0005", timeout - 10)
+                        Else : Me.sendMsg("0005", "-")
+                        End If
+                    End SyncLock
                 Else : Me.sendMsg("0005", "-")
                 End If
 

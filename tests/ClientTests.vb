@@ -32,7 +32,9 @@ Public Class ClientTests
         Dim answer As String = ""
         Dim buffer(65535) As Byte
         Do While answer.Split({"]]"}, StringSplitOptions.None).Length <= count
-            answer &= Encoding.ASCII.GetString(buffer, 0, client.GetStream().Read(buffer, 0, buffer.Length))
+            Dim received As Integer = client.GetStream().Read(buffer, 0, buffer.Length)
+            If received = 0 Then Exit Do
+            answer &= Encoding.ASCII.GetString(buffer, 0, received)
         Loop
         Return answer
     End Function
@@ -47,7 +49,10 @@ Public Class ClientTests
     <Fact>
     Public Sub OnlyAFreePlayerCanBeClaimed()
         Using first As TcpClient = Connect(), second As TcpClient = Connect()
-            Assert.Equal("[[000520]]", Ask(first, "[[0002" & (mFirst + 1) & "]]"))
+            ' The claim arrives in two reads.
+            first.GetStream().Write(Encoding.ASCII.GetBytes("[[0002"), 0, 6)
+            Thread.Sleep(200)
+            Assert.Equal("[[000520]]", Ask(first, (mFirst + 1) & "]]"))
             Dim firstNumber As Integer = homeTeam(1).UserID
             Assert.Equal("[[0005-]]", Ask(second, "[[0002" & (mFirst + 1) & "]]"))
             Assert.Equal("[[0005-]]", Ask(second, "[[000299999]]"))
