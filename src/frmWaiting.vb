@@ -23,15 +23,15 @@ Public Class frmWaiting
 
     Private Sub btnConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConfig.Click
         fbdSetPaths.Description = "Selecione o caminho para envio de dados ao simulador"
-        fbdSetPaths.ShowDialog()
+        If fbdSetPaths.ShowDialog() <> DialogResult.OK Then Exit Sub
         inputPath = fbdSetPaths.SelectedPath
 
         fbdSetPaths.Description = "Selecione o caminho para recebimento de dados ao simulador"
-        fbdSetPaths.ShowDialog()
+        If fbdSetPaths.ShowDialog() <> DialogResult.OK Then Exit Sub
         outputPath = fbdSetPaths.SelectedPath
 
         ofdLoadJAR.Title = "Selecione o arquivo do simulador"
-        ofdLoadJAR.ShowDialog()
+        If ofdLoadJAR.ShowDialog() <> DialogResult.OK Then Exit Sub
         jarFile = ofdLoadJAR.FileName
 
         btnRead.Enabled = True
@@ -40,7 +40,7 @@ Public Class frmWaiting
 
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
         ofdLoadXML.Title = "Selecione o arquivo de dados inicial"
-        ofdLoadXML.ShowDialog()
+        If ofdLoadXML.ShowDialog() <> DialogResult.OK Then Exit Sub
         initXMLPath = ofdLoadXML.FileName
 
         If Not (initXMLPath = String.Empty) Then
@@ -105,6 +105,7 @@ Public Class frmWaiting
 
         tmrProgress.Enabled = True
 
+        If Not sim Is Nothing Then sim.Dispose()
         sim = New Process
         sim.StartInfo.FileName = "java"
         sim.StartInfo.Arguments = simExe & simInit & simInput & simOutput
@@ -149,7 +150,8 @@ Public Class frmWaiting
 
         End If
 
-        If sim.HasExited Then
+        ' The simulator may exit before every line it wrote has been read, so the run ends with its output.
+        If r Is Nothing And sim.HasExited Then
             tmrProgress.Enabled = False
 
             ' This runs before the labels are refreshed, so they show whatever it leaves in Goals.
