@@ -50,6 +50,8 @@ Partial Module mXML
     Private Sub readTeam(ByRef teamNode As XmlNode, ByRef team As Team)
         ' The first child is the name, and every child of the second child is one player.
         team.Name = teamNode.ChildNodes.Item(0).InnerText
+        ' Reading again replaces the players read before.
+        team.getPlayerBindingSource.Clear()
 
         Dim i As Integer
         For i = 0 To teamNode.ChildNodes.Item(1).ChildNodes.Count - 1
