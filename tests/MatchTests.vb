@@ -19,11 +19,9 @@ Public Module Match
     End Function
 
     ''' <summary>
-    ''' Imports StartFile into two new teams, as Importar does, and returns the first player's PID.
+    ''' Imports StartFile into the two teams, as Importar does, and returns the first player's PID.
     ''' </summary>
     Public Function ImportTeams() As Integer
-        homeTeam = New Team
-        awayTeam = New Team
         Dim first As Integer = currPID
         readInitXML(WriteTemp("simInit.xml", StartFile))
         Return first
