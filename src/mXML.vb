@@ -1,5 +1,5 @@
 Imports System.Xml
-Partial Module mXML
+Module mXML
 
     Public Sub readInitXML(ByVal path As String)
         Dim doc As New XmlDocument
