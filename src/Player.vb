@@ -2,10 +2,6 @@
 ''' Jogador em campo
 ''' </summary>
 <Serializable()> Public Class Player
-    ''' <summary>
-    ''' Every instance registers itself in sPlayers and is never removed, so getByPID finds any
-    ''' player ever created.
-    ''' </summary>
     Private mPid As Integer
     Private mName As String
     Private mNumber As Integer
@@ -21,6 +17,10 @@
     Private mUserID As Integer = -1
     Private mTeam As Team
 
+    ''' <summary>
+    ''' Every instance registers itself in sPlayers and is never removed, so getByPID finds any
+    ''' player ever created.
+    ''' </summary>
     Private Shared sPlayers As New List(Of Player)
 
     ''' <summary>
