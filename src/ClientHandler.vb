@@ -23,9 +23,9 @@ Public Class ClientHandler
         parse = AddressOf parseCode
     End Sub
 
-    Public Sub startClient(ByVal inClientSocket As TcpClient, ByVal clineNo As String)
+    Public Sub startClient(ByVal inClientSocket As TcpClient, ByVal clientNo As String)
         clientSocket = inClientSocket
-        clNo = clineNo
+        clNo = clientNo
         mctThread = New Thread(AddressOf listen)
         ' A background thread does not keep the program running once the window is closed.
         mctThread.IsBackground = True
